@@ -1,16 +1,18 @@
 Imports JalsaTro.DXAV
 Imports System.Timers
 
-Namespace SensorDOG
+Namespace JalsaTro.SensorDOG
 Public Class DogForm
     Public Class DogSettingClass
         Public DogVoiceFile As String
+        Public DogVoiceDir As String
         Public DogViewFile As String
         Public MinWaitSec As Integer = 3
         Public MaxWaitSec As Integer = 10
     End Class
     Dim m_dogSetting As DogSettingClass
     Dim m_audio As Audio
+    Dim m_voices() As String
     WithEvents m_timGifAnimation As New System.Timers.Timer(100)
     Public Sub New(ByVal setting As DogSettingClass)
         ' この呼び出しはDesignerで必要です。
@@ -19,7 +21,9 @@ Public Class DogForm
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
         m_dogSetting = setting
         m_audio = New Audio
-        m_audio.Open(m_dogSetting.DogVoiceFile)
+        ' 鳴き声は DogVoiceDir のファイルから選ぶ
+        m_voices = System.IO.Directory.GetFiles(m_dogSetting.DogVoiceDir)
+        m_audio.Open(m_voices(0))
         picDogView.Image = System.Drawing.Image.FromFile(m_dogSetting.DogViewFile).Clone
         Me.Size = picDogView.Image.Size
         Me.Height += 20
@@ -47,6 +51,7 @@ Public Class DogForm
                 ' CInt(3.15) = 3, so 6000 ms. Rounding makes the two end values half as likely as
                 ' the others.
                 ms += CInt(Rnd() * (m_dogSetting.MaxWaitSec - m_dogSetting.MinWaitSec)) * 1000
+                m_audio.Open(m_voices(CInt(Int(Rnd() * m_voices.Length))))
                 Dim balance As Integer
                 ' Balance is drawn from -5000 to 5000.
                 balance = CInt(Rnd() * 10000) - 5000

@@ -1,4 +1,4 @@
-Namespace SensorDOG
+Namespace JalsaTro.SensorDOG
 Public Class InfoForm
 
     Private Sub InfoForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

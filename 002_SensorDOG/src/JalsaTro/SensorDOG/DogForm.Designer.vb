@@ -1,4 +1,4 @@
-Namespace SensorDOG
+Namespace JalsaTro.SensorDOG
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class DogForm
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports JalsaTro.BaseUtil
-Namespace SensorDOG
+Namespace JalsaTro.SensorDOG
 Public Class Main
     Public Sub Run()
         Dim dir As String = File.GetDirectoryWithSeparatpr(My.Application.Info.DirectoryPath) & "log" & System.IO.Path.DirectorySeparatorChar

@@ -1,0 +1,39 @@
+Namespace JalsaTro.BaseUtil
+    ''' <summary>
+    ''' 数字だけを受け付けるモードを持つテキストボックス
+    ''' </summary>
+    Public Class TextBoxEx
+        Inherits TextBox
+
+        Public Enum TextModeEnum
+            Text
+            NumberInt
+            Numeric
+        End Enum
+
+        Public Property TextMode As TextModeEnum = TextModeEnum.Text
+        ''' <summary>
+        ''' 数字モードで空にしたとき 0 を表示する
+        ''' </summary>
+        Public Property PrintZero As Boolean
+        ''' <summary>
+        ''' 数字モードでフォーカスが離れたときの書式 (Format 関数の書式)
+        ''' </summary>
+        Public Property TextFormat As String
+
+        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+            If TextMode <> TextModeEnum.Text AndAlso Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
+                e.Handled = True
+            End If
+            MyBase.OnKeyPress(e)
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            If TextMode <> TextModeEnum.Text Then
+                If Text = "" AndAlso PrintZero Then Text = "0"
+                If Text <> "" AndAlso TextFormat <> "" Then Text = Format(CLng(Text), TextFormat)
+            End If
+            MyBase.OnLeave(e)
+        End Sub
+    End Class
+End Namespace
