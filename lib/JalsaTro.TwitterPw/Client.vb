@@ -31,7 +31,11 @@ Namespace JalsaTro.TwitterPw
         ''' </summary>
         Public Sub StartOAuth()
             Dim url As String = m_twitter.GetAuthorizationLink(m_ck, m_cks)
-            Process.Start(url)
+            ' ブラウザで開けないときも、リンクは入力欄の説明に出る
+            Try
+                Process.Start(url)
+            Catch ex As ComponentModel.Win32Exception
+            End Try
             Dim pin As String = InputBox("認証ページに表示された PIN を入力してください。" & vbCrLf & url, "Twitter設定")
             If pin = "" Then Exit Sub
             m_twitter.GetAccessTokens(pin)
