@@ -50,6 +50,13 @@ Module Helpers
         Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
+    ''' <summary>Stops the timers a form or monitor left running, so no later test waits on them.</summary>
+    Public Sub StopTimers(ByVal target As Object)
+        For Each fi As FieldInfo In target.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(Timers.Timer))
+            DirectCast(fi.GetValue(target), Timers.Timer)?.Stop()
+        Next
+    End Sub
+
     Public Function NewFolder() As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "wanko-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(d)
@@ -94,3 +101,58 @@ Module Helpers
         Return out
     End Function
 End Module
+
+''' <summary>A small SMTP receiver on 127.0.0.1 that keeps every message it gets.</summary>
+Public Class SmtpSink
+    Private ReadOnly m_listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+    Public ReadOnly Mails As New Concurrent.ConcurrentQueue(Of String)
+    Public ReadOnly Port As Integer
+
+    Public Sub New()
+        m_listener.Start()
+        Port = DirectCast(m_listener.LocalEndpoint, Net.IPEndPoint).Port
+        Call New Threading.Thread(AddressOf serve) With {.IsBackground = True}.Start()
+    End Sub
+
+    Private Sub serve()
+        Dim latin As Text.Encoding = Text.Encoding.GetEncoding("iso-8859-1")
+        Do
+            Using c As Net.Sockets.TcpClient = m_listener.AcceptTcpClient(), r As New StreamReader(c.GetStream(), latin), w As New StreamWriter(c.GetStream(), latin) With {.AutoFlush = True, .NewLine = vbCrLf}
+                w.WriteLine("220 sink")
+                Dim line As String = r.ReadLine()
+                While line IsNot Nothing AndAlso Not line.StartsWith("QUIT")
+                    If line.StartsWith("DATA") Then
+                        w.WriteLine("354 go on")
+                        Dim mail As New Text.StringBuilder
+                        line = r.ReadLine()
+                        While line <> "."
+                            mail.Append(line).Append(vbCrLf)
+                            line = r.ReadLine()
+                        End While
+                        Mails.Enqueue(mail.ToString())
+                    End If
+                    w.WriteLine("250 ok")
+                    line = r.ReadLine()
+                End While
+                w.WriteLine("221 bye")
+            End Using
+        Loop
+    End Sub
+
+    ''' <summary>Decodes quoted-printable text (a Q-encoded word or a body) in the given charset.</summary>
+    Public Shared Function DecodeQ(ByVal s As String, ByVal charset As String) As String
+        s = s.Replace("=" & vbCrLf, "")
+        Dim bytes As New List(Of Byte)
+        Dim i As Integer = 0
+        While i < s.Length
+            If s(i) = "="c Then
+                bytes.Add(Convert.ToByte(s.Substring(i + 1, 2), 16))
+                i += 3
+            Else
+                bytes.Add(CByte(AscW(s(i))))
+                i += 1
+            End If
+        End While
+        Return Text.Encoding.GetEncoding(charset).GetString(bytes.ToArray())
+    End Function
+End Class

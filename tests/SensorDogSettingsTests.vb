@@ -94,7 +94,7 @@ Public Class SensorDogSettingsTests
         f.Show()
         Dim shown As New List(Of String)
         For Each b As Button In {f.btnAlertViewfileBrows, f.btnAlertVoiceFileBrows, f.btnDogView, f.btnDogVoiceFileBrows, f.btnBrowsFolder}
-            WhenShown(Function(d) d IsNot f, Sub(d)
+            WhenShown(Function(d) d.GetType().Name = "DialogForm", Sub(d)
                                                  shown.Add(d.Text)
                                                  d.Close()
                                              End Sub)
