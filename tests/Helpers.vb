@@ -94,6 +94,11 @@ Module Helpers
         Return Process.Start(si)
     End Function
 
+    ''' <summary>The id of a shown X window with this title, or Nothing.</summary>
+    Public Function FindWindow(ByVal title As String) As String
+        Return Xdotool("search --onlyvisible --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).LastOrDefault(Function(w) Xdotool("getwindowname " & w).Trim() = title)
+    End Function
+
     Public Function Xdotool(ByVal args As String) As String
         Dim p As Process = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim out As String = p.StandardOutput.ReadToEnd()
