@@ -21,7 +21,9 @@ Namespace JalsaTro.BaseUtil
         Public Function GetList() As FileInfoCollection
             Dim list As New FileInfoCollection
             For Each f As String In FileSystem.GetFiles(Path, FileSearchOption)
+                ' Refresh は今の状態を読み込んで保持する (FileInfo は初回参照まで読まない)
                 list.FileInfo(f) = New IO.FileInfo(f)
+                list.FileInfo(f).Refresh()
             Next
             Return list
         End Function

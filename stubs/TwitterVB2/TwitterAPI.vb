@@ -35,7 +35,7 @@ Namespace TwitterVB2
             If m_app Is Nothing OrElse data.Accounts.Count = 0 Then Throw TwitterAPIException.Create(401, "Unauthorized")
             m_pin = New Random().Next(1000000, 9999999).ToString()
             Dim page As String = IO.Path.Combine(IO.Path.GetDirectoryName(IO.Path.GetFullPath(TwitterData.FilePath)), "authorize.html")
-            IO.File.WriteAllText(page, String.Format("<html><body><p>{0} ({1}) を {2} に連携しました。</p><p>PIN: {3}</p></body></html>",
+            IO.File.WriteAllText(page, String.Format("<html><body><p>{0} ({1}) による {2} との連携を許可しました。</p><p>PIN: {3}</p></body></html>",
                                                      data.Accounts(0).Name, data.Accounts(0).ScreenName, m_app.Name, m_pin))
             Return New Uri(page).AbsoluteUri
         End Function
