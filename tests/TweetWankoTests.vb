@@ -132,3 +132,40 @@ Public Class TweetWankoTests
         End Using
     End Sub
 End Class
+
+''' <summary>The ears' control draws the image of its state, with the key colour see-through.</summary>
+Public Class ImageButtonTests
+    Private Shared Function solid(ByVal c As Color) As Bitmap
+        Dim b As New Bitmap(10, 10)
+        Using g As Graphics = Graphics.FromImage(b)
+            g.Clear(c)
+        End Using
+        Return b
+    End Function
+
+    Private Shared Function drawn(ByVal b As Control) As Color
+        Using bmp As New Bitmap(10, 10)
+            b.DrawToBitmap(bmp, New Rectangle(0, 0, 10, 10))
+            Return Color.FromArgb(bmp.GetPixel(5, 5).ToArgb())
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ImageButton_DrawsNormalPressedAndDisabledImages_AndTheKeyColourIsSeeThrough()
+        Dim f As New Form With {.BackColor = Color.Lime}
+        Dim b As New JalsaTro.ImageButton.ImageButtonCtl With {.Size = New Size(10, 10), .BackColor = Color.Transparent, .NormalImage = solid(Color.Red),
+            .PressedImage = solid(Color.Blue), .DisabledImage = solid(Color.Gray), .TransparencyKeyColor = Color.Fuchsia}
+        f.Controls.Add(b)
+        f.Show()
+        Assert.Equal(Color.Red.ToArgb(), drawn(b).ToArgb())
+        Invoke(b, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Assert.Equal(Color.Blue.ToArgb(), drawn(b).ToArgb())
+        Invoke(b, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        b.Enabled = False
+        Assert.Equal(Color.Gray.ToArgb(), drawn(b).ToArgb())
+        b.Enabled = True
+        b.NormalImage = solid(Color.Fuchsia)
+        Assert.NotEqual(Color.Fuchsia.ToArgb(), drawn(b).ToArgb())
+        f.Close()
+    End Sub
+End Class
