@@ -127,7 +127,7 @@ Public Class TweetWankoTests
             Assert.True(WaitFor(Function() FindWindow("ついーとわんこ") IsNot Nothing))
             Xdotool("mousemove --window " & FindWindow("ついーとわんこ") & " 300 100 click 3")
             Threading.Thread.Sleep(1000)
-            Xdotool("mousemove_relative 30 62 click 1")
+            Xdotool("key Up Return")
             Assert.True(p.WaitForExit(10000))
         End Using
     End Sub
