@@ -16,9 +16,6 @@ Namespace JalsaTro.BaseUtil
         ''' 数字モードで空にしたとき 0 を表示する
         ''' </summary>
         Public Property PrintZero As Boolean
-        ''' <summary>
-        ''' 数字モードでフォーカスが離れたときの書式 (Format 関数の書式)
-        ''' </summary>
         Public Property TextFormat As String
 
         Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
@@ -29,10 +26,7 @@ Namespace JalsaTro.BaseUtil
         End Sub
 
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)
-            If TextMode <> TextModeEnum.Text Then
-                If Text = "" AndAlso PrintZero Then Text = "0"
-                If Text <> "" AndAlso TextFormat <> "" Then Text = Format(CLng(Text), TextFormat)
-            End If
+            If TextMode <> TextModeEnum.Text AndAlso Text = "" AndAlso PrintZero Then Text = "0"
             MyBase.OnLeave(e)
         End Sub
     End Class

@@ -13,9 +13,6 @@ Namespace JalsaTro.ImageButton
         Public Property PressedImage As Image
         Public Property HoverImage As Image
         Public Property DisabledImage As Image
-        ''' <summary>
-        ''' True のとき、押下中の画像がなければ通常の画像を 1 ドットずらして押下を表す
-        ''' </summary>
         Public Property IsAutoButtonImage As Boolean
         Public Property TransparencyKeyColor As Color = Color.Empty
 
@@ -57,10 +54,9 @@ Namespace JalsaTro.ImageButton
             MyBase.OnPaintBackground(e)
             Dim img As Image = CurrentImage()
             If img Is Nothing Then Exit Sub
-            Dim offset As Integer = If(m_pressed AndAlso PressedImage Is Nothing AndAlso IsAutoButtonImage, 1, 0)
             Using bmp As New Bitmap(img)
                 If Not TransparencyKeyColor.IsEmpty Then bmp.MakeTransparent(TransparencyKeyColor)
-                e.Graphics.DrawImage(bmp, offset, offset, img.Width, img.Height)
+                e.Graphics.DrawImage(bmp, 0, 0, img.Width, img.Height)
             End Using
         End Sub
     End Class
