@@ -96,6 +96,8 @@ Public Class SensorDogSettingsTests
         For Each b As Button In {f.btnAlertViewfileBrows, f.btnAlertVoiceFileBrows, f.btnDogView, f.btnDogVoiceFileBrows, f.btnBrowsFolder}
             WhenShown(Function(d) d.GetType().Name = "DialogForm", Sub(d)
                                                  shown.Add(d.Text)
+                                                 ' Mono's file view makes its thumbnails through this thread; closing before they are done hangs.
+                                                 WaitFor(Function() False, 500)
                                                  d.Close()
                                              End Sub)
             b.PerformClick()
