@@ -20,7 +20,7 @@ Public Class SensorDogWatchTests
     Public Sub Dispose() Implements IDisposable.Dispose
         started.ForEach(AddressOf StopTimers)
         ' An alert still showing hides itself through the window's thread, which must run until then.
-        If started.OfType(Of AlertForm).Any() Then WaitFor(Function() False, 1500)
+        If started.Any(Function(x) x.GetType().Name = "AlertForm") Then WaitFor(Function() False, 1500)
         Diagnostics.Trace.Listeners.Remove(listener)
         System.Console.SetOut(New StreamWriter(System.Console.OpenStandardOutput()) With {.AutoFlush = True})
     End Sub
@@ -129,6 +129,28 @@ Public Class SensorDogWatchTests
         Assert.Equal("パソわんこ　異常検知", SmtpSink.DecodeQ(subject.Replace("_", " "), "iso-2022-jp"))
         Dim body As String = Regex.Match(mails(0), "(?is)quoted-printable\r\n\r\n(.+?)\r\n(\r\n|$)").Groups(1).Value
         Assert.Matches("^パソわんこが異常を検知しました！監視からのお知らせ\d{4}/\d\d/\d\d \d\d:\d\d:\d\d$", SmtpSink.DecodeQ(body, "iso-2022-jp"))
+    End Sub
+
+    <Fact>
+    Public Sub S7_TheOlderMonitorAlsoAddressesEachMailToItsReceiverAlone()
+        Dim sink As New SmtpSink()
+        Dim s As New Global.SensorDOG.AllSettingsClass()
+        s.MonitorSetting.Monitor.Path = NewFolder()
+        s.MonitorSetting.MonitorInterval = 1
+        s.MonitorSetting.AlertMail.SenderAddress = "dog@example.com"
+        s.MonitorSetting.AlertMail.ReciverAddress = {New Global.SensorDOG.AllSettingsClass.MailMessageSettingClass.RecieverAddressSet With {.Address = "a@example.com"},
+                                                     New Global.SensorDOG.AllSettingsClass.MailMessageSettingClass.RecieverAddressSet With {.Address = "b@example.com"}}
+        s.AlertSetting.ViewFile = Dir & "gazou/alert.gif"
+        s.AlertSetting.VoiceFile = Dir & "ongen/alert.mp3"
+        s.AlertSetting.ViewSecond = 1
+        Dim monitor As New Global.SensorDOG.MonitorClass(s.MonitorSetting) With {.SMTP = New JalsaTro.Mail.SmtpSetting With {.Host = "127.0.0.1", .Port = sink.Port}}
+        monitor.AlertForm = New Global.SensorDOG.AlertForm(s.AlertSetting)
+        monitor.Start()
+        started.AddRange({monitor.AlertForm, monitor})
+        IO.File.WriteAllText(Path.Combine(s.MonitorSetting.Monitor.Path, "1.txt"), "")
+
+        Assert.True(WaitFor(Function() sink.Mails.Count = 2))
+        Assert.Contains("To: b@example.com" & vbCrLf, sink.Mails.ToArray()(1))
     End Sub
 
     <Fact>

@@ -59,6 +59,12 @@ Public Class MonitorClass
                 Using msg As System.Net.Mail.MailMessage = .AlertMail.GetMailMessage("", "" & Format(nowTime, "yyyy/MM/dd HH:mm:ss"))
                     For Each r As AllSettingsClass.MailMessageSettingClass.RecieverAddressSet In .AlertMail.ReciverAddress
                         If r.Address <> "" Then
+                            ' Each receiver gets a mail addressed only to them, with only their attachment.
+                            msg.To.Clear()
+                            For Each a As System.Net.Mail.Attachment In msg.Attachments
+                                a.Dispose()
+                            Next
+                            msg.Attachments.Clear()
                             msg.To.Add(r.Address)
 
                             If r.AttacheFlag Then
@@ -70,9 +76,9 @@ Public Class MonitorClass
                             End If
                             ' A failed send is logged and the loop goes on to the next receiver.
                             Try
-                                Dim client As System.Net.Mail.SmtpClient
-                                client = SMTP.CreateSmtpClient
-                                client.Send(msg)
+                                Using client As System.Net.Mail.SmtpClient = SMTP.CreateSmtpClient
+                                    client.Send(msg)
+                                End Using
                                 DebugWrite("メールを送信しました")
                             Catch ex As Exception
                                 DebugWrite("メールの送信に失敗しました")

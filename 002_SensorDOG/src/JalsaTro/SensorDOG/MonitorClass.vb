@@ -69,8 +69,12 @@ Public Class MonitorClass
                     For Each reciverAddress In .AlertMail.ReciverAddress
                         If reciverAddress.Address <> "" Then
                             ' One message is reused, so each recipient gets their own copy
-                            ' addressed only to them.
+                            ' addressed only to them, with only their attachment.
                             mailMess.To.Clear()
+                            For Each attached As System.Net.Mail.Attachment In mailMess.Attachments
+                                attached.Dispose()
+                            Next
+                            mailMess.Attachments.Clear()
                             mailMess.To.Add(reciverAddress.Address)
                             If reciverAddress.AttacheFlag Then
                                 For Each attacheFileName In filelistMod.FileInfo.Keys
@@ -81,9 +85,9 @@ Public Class MonitorClass
                             End If
                             ' A failed send is logged and the loop moves on to the next recipient.
                             Try
-                                Dim sc As System.Net.Mail.SmtpClient
-                                sc = SMTP.CreateSmtpClient
-                                sc.Send(mailMess)
+                                Using sc As System.Net.Mail.SmtpClient = SMTP.CreateSmtpClient
+                                    sc.Send(mailMess)
+                                End Using
                                 DebugWrite("メールを送信しました")
                             Catch ex As Exception
                                 DebugWrite("メールの送信に失敗しました")
