@@ -51,7 +51,7 @@ Public Class SensorDogSettingsTests
     End Sub
 
     <Fact>
-    Public Sub S1_NumberBoxesTakeDigitsOnly()
+    Public Sub S1_NumberBoxesTakeDigitsOnly_AndOkKeepsTheValueOfABoxHoldingNoNumber()
         Dim f As New ConfigForm()
         f.Show()
         f.txtMonitorINterval.Text = ""
@@ -61,7 +61,13 @@ Public Class SensorDogSettingsTests
             If Not e.Handled Then f.txtMonitorINterval.AppendText(c)
         Next
         Assert.Equal("12", f.txtMonitorINterval.Text)
-        f.Close()
+
+        ' Pasted text passes the key filter.
+        f.txtMonitorINterval.Text = "abc"
+        f.txtDogMaxWait.Text = "20"
+        f.btnOK.PerformClick()
+        Dim s As AllSettingsClass = AllSettingsClass.loadSetting()
+        Assert.Equal({10, 20}, {s.MonitorSetting.MonitorInterval, s.DogSetting.MaxWaitSec})
     End Sub
 
     <Fact>

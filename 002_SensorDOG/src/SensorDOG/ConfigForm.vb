@@ -58,12 +58,12 @@ Public Class ConfigForm
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         With m_setting.MonitorSetting.AlertMail
             .SenderAddress = txtSender.Text
-            ' ReDim without Preserve rebuilds the array with exactly two slots (indices 0 and 1),
-            ' each Nothing, so both entries must be created before use. Any third recipient loaded
-            ' earlier is dropped, and an empty box is still saved as an empty address.
-            ReDim .ReciverAddress(1)
-            .ReciverAddress(0) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet
-            .ReciverAddress(1) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet
+            ' ReDim Preserve keeps exactly two slots (indices 0 and 1) with their AttacheFlag; a
+            ' slot that is Nothing is created before use. Any third recipient loaded earlier is
+            ' dropped, and an empty box is still saved as an empty address.
+            ReDim Preserve .ReciverAddress(1)
+            If .ReciverAddress(0) Is Nothing Then .ReciverAddress(0) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet
+            If .ReciverAddress(1) Is Nothing Then .ReciverAddress(1) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet
             .ReciverAddress(0).Address = txtReciever.Text
             .ReciverAddress(1).Address = txtReciever2.Text
             .Subject = txtSubject.Text
@@ -72,18 +72,18 @@ Public Class ConfigForm
         End With
         With m_setting.MonitorSetting
             .Monitor.Path = txtMonitorPath.Text
-            .MonitorInterval = txtMonitorINterval.Text
+            If IsNumeric(txtMonitorINterval.Text) Then .MonitorInterval = txtMonitorINterval.Text
         End With
         With m_setting.AlertSetting
-            .ViewSecond = txtAlertSecond.Text
+            If IsNumeric(txtAlertSecond.Text) Then .ViewSecond = txtAlertSecond.Text
             .ViewFile = txtAlertViewFile.Text
             .VoiceFile = txtAlertVoice.Text
         End With
         With m_setting.DogSetting
             .DogViewFile = txtDogView.Text
             .DogVoiceFile = txtDogVoice.Text
-            .MinWaitSec = txtDogMinWait.Text
-            .MaxWaitSec = txtDogMaxWait.Text
+            If IsNumeric(txtDogMinWait.Text) Then .MinWaitSec = txtDogMinWait.Text
+            If IsNumeric(txtDogMaxWait.Text) Then .MaxWaitSec = txtDogMaxWait.Text
         End With
         m_setting.EnableLog = chkEnableLog.Checked
 
@@ -102,10 +102,11 @@ Public Class ConfigForm
     Private Sub btnSMTP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSMTP.Click
         ' The SMTP setting is replaced only when that dialog returns OK, and it reaches disk only
         ' if this form's OK is pressed afterwards.
-        Dim frm As New SmtpSettingForm(m_setting.SMTP)
-        If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            m_setting.SMTP = frm.Setting
-        End If
+        Using frm As New SmtpSettingForm(m_setting.SMTP)
+            If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                m_setting.SMTP = frm.Setting
+            End If
+        End Using
 
     End Sub
 
@@ -150,8 +151,9 @@ Public Class ConfigForm
     End Sub
     'バージョン情報
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim frm As New InfoForm
-        frm.ShowDialog()
+        Using frm As New InfoForm
+            frm.ShowDialog()
+        End Using
     End Sub
 End Class
 End Namespace

@@ -55,10 +55,10 @@ Public Class ConfigForm
         With m_setting.MonitorSetting.AlertMail
             .SenderAddress = txtSender.Text
             ' Always stores exactly two recipient slots (upper bound 1), even when a box is empty,
-            ' so the next load fills both boxes.
-            .ReciverAddress = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet(1) {}
-            .ReciverAddress(0) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet()
-            .ReciverAddress(1) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet()
+            ' so the next load fills both boxes. Saved slots keep their AttacheFlag.
+            ReDim Preserve .ReciverAddress(1)
+            If .ReciverAddress(0) Is Nothing Then .ReciverAddress(0) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet()
+            If .ReciverAddress(1) Is Nothing Then .ReciverAddress(1) = New AllSettingsClass.MailMessageSettingClass.RecieverAddressSet()
             .ReciverAddress(0).Address = txtReciever.Text
             .ReciverAddress(1).Address = txtReciever2.Text
             .Subject = txtSubject.Text
@@ -67,13 +67,13 @@ Public Class ConfigForm
         '監視
         With m_setting.MonitorSetting
             .Monitor.Path = txtMonitorPath.Text
-            .MonitorInterval = txtMonitorINterval.Text
+            If IsNumeric(txtMonitorINterval.Text) Then .MonitorInterval = txtMonitorINterval.Text
         End With
         '警告
         With m_setting.AlertSetting
             ' txtAlertSecond is an integer-mode box that starts at "0"; CInt turns its text into
-            ' seconds.
-            .ViewSecond = CInt(txtAlertSecond.Text)
+            ' seconds. A box left blank or holding no number keeps the value it had.
+            If IsNumeric(txtAlertSecond.Text) Then .ViewSecond = CInt(txtAlertSecond.Text)
             .ViewFile = txtAlertViewFile.Text
             .VoiceFile = txtAlertVoice.Text
         End With
@@ -81,8 +81,8 @@ Public Class ConfigForm
         With m_setting.DogSetting
             .DogViewFile = txtDogView.Text
             .DogVoiceDir = txtDogVoice.Text
-            .MinWaitSec = txtDogMinWait.Text
-            .MaxWaitSec = txtDogMaxWait.Text
+            If IsNumeric(txtDogMinWait.Text) Then .MinWaitSec = txtDogMinWait.Text
+            If IsNumeric(txtDogMaxWait.Text) Then .MaxWaitSec = txtDogMaxWait.Text
         End With
         'Twitter
         With m_setting.MonitorSetting.TwitteSetting
@@ -109,10 +109,11 @@ Public Class ConfigForm
     ''' afterwards.
     ''' </summary>
     Private Sub btnSMTP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSMTP.Click
-        Dim f As New JalsaTro.Mail.SmtpSettingForm(m_setting.SMTP)
-        If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            m_setting.SMTP = f.Setting
-        End If
+        Using f As New JalsaTro.Mail.SmtpSettingForm(m_setting.SMTP)
+            If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                m_setting.SMTP = f.Setting
+            End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -162,8 +163,9 @@ Public Class ConfigForm
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim f As New InfoForm
-        f.ShowDialog()
+        Using f As New InfoForm
+            f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnTwitterConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTwitterConfig.Click
