@@ -33,7 +33,9 @@ Public Class AlertForm
         Me.Visible = False
         Application.DoEvents()
         If True Then
-            Me.picAlert.Image = Image.FromFile(m_alertSetting.ViewFile).Clone
+            Using img As Image = Image.FromFile(m_alertSetting.ViewFile)
+                Me.picAlert.Image = img.Clone
+            End Using
             m_timGifAnimation.Start()
         End If
 

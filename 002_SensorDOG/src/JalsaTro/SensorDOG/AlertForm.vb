@@ -51,7 +51,9 @@ Public Class AlertForm
         Me.Visible = False
         Application.DoEvents()
 
-        picAlert.Image = Image.FromFile(m_alertSetting.ViewFile).Clone
+        Using img As Image = Image.FromFile(m_alertSetting.ViewFile)
+            picAlert.Image = img.Clone
+        End Using
 
         ' gif 再生開始
         m_timGifAnimation.Start()

@@ -24,7 +24,9 @@ Public Class DogForm
         ' 鳴き声は DogVoiceDir のファイルから選ぶ
         m_voices = System.IO.Directory.GetFiles(m_dogSetting.DogVoiceDir)
         m_audio.Open(m_voices(0))
-        picDogView.Image = System.Drawing.Image.FromFile(m_dogSetting.DogViewFile).Clone
+        Using img As System.Drawing.Image = System.Drawing.Image.FromFile(m_dogSetting.DogViewFile)
+            picDogView.Image = img.Clone
+        End Using
         Me.Size = picDogView.Image.Size
         Me.Height += 20
         picDogView.SizeMode = PictureBoxSizeMode.Zoom
