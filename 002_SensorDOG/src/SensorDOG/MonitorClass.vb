@@ -20,6 +20,8 @@ Public Class MonitorClass
     End Sub
     WithEvents m_fileMonitor As System.Timers.Timer
     Dim m_filelistOld As FileInfoCollection
+    ' Ticks come on pool threads; a slow send must not let the next tick run beside it.
+    Dim m_tickLock As New Object
     Public Sub Start()
         With m_setting
             ' Seconds to milliseconds: the default 10 gives 10000.
@@ -30,6 +32,7 @@ Public Class MonitorClass
         m_fileMonitor.Start()
     End Sub
     Private Sub m_fileMonitor_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles m_fileMonitor.Elapsed
+        SyncLock m_tickLock
         DebugWrite("ファイルチェック")
         Dim filelistNew As FileInfoCollection
         Dim filelistMod As FileInfoCollection
@@ -48,6 +51,7 @@ Public Class MonitorClass
 
         ' The baseline moves forward on every tick, so each new file is reported once.
         m_filelistOld = filelistNew
+        End SyncLock
     End Sub
     Dim m_lastAlert As DateTime
     Private Sub sendAlertMail(ByVal filelistMod As FileInfoCollection)

@@ -21,6 +21,8 @@ Public Class MonitorClass
     Private WithEvents m_fileMonitor As Timers.Timer
     Private m_filelistOld As FileInfoCollection
     Private m_lastAlert As Date
+    ' Ticks come on pool threads; a slow send must not let the next tick run beside it.
+    Private ReadOnly m_tickLock As New Object
     Public Sub Start()
         With m_setting
             ' MonitorInterval is in seconds and the timer takes milliseconds, so the default 10
@@ -37,6 +39,7 @@ Public Class MonitorClass
     ''' System.Timers.Timer raises this on a thread-pool thread, not the UI thread.
     ''' </summary>
     Private Sub m_fileMonitor_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles m_fileMonitor.Elapsed
+        SyncLock m_tickLock
         DebugWrite("ファイルチェック")
         Dim filelistNew As FileInfoCollection
         Dim filelistMod As FileInfoCollection
@@ -52,6 +55,7 @@ Public Class MonitorClass
         ' The new listing becomes the baseline whether or not an alert went out, so each file is
         ' reported once.
         m_filelistOld = filelistNew
+        End SyncLock
     End Sub
 
     Private Sub sendAlertMail(ByVal filelistMod As FileInfoCollection)
