@@ -13,7 +13,7 @@ Public Class ChannelCollection
     ''' <summary>
     ''' Compared in minutes by DateDiff, so 60 accepts posts under an hour old.
     ''' </summary>
-    Private m_twitterSinceSec As Integer = 60       'タイムライン取得の何分以内のものからにするか(HomeTimeline用)
+    Private m_twitterSinceMin As Integer = 60       'タイムライン取得の何分以内のものからにするか(HomeTimeline用)
 
     ''' TwitterVBインスタンスのセット
     Public Sub SetTwitter(ByVal twAPI As TwitterVB2.TwitterAPI)
@@ -33,7 +33,7 @@ Public Class ChannelCollection
             ' The first matching post in timeline order wins; with none, Nothing is returned.
             For Each tw As TwitterVB2.TwitterStatus In tweets
                 If tw.Source Like "*パソわんこ*" Then
-                    If DateDiff(DateInterval.Minute, tw.CreatedAtLocalTime, Now()) < m_twitterSinceSec Then
+                    If DateDiff(DateInterval.Minute, tw.CreatedAtLocalTime, Now()) < m_twitterSinceMin Then
                         CurrentTweet = tw
                         Exit For
                     End If

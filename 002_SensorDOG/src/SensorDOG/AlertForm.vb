@@ -52,7 +52,7 @@ Public Class AlertForm
     Private Delegate Sub setVisibleThreadSafe(ByVal visible As Boolean)
     Private Sub alertThreadWork()
 
-        Dim someSub As New setVisibleThreadSafe(AddressOf Me.setVisible)
+        Dim setVisibleThrSafe As New setVisibleThreadSafe(AddressOf Me.setVisible)
 
         'アラーム
         m_audio.SeekTop()
@@ -62,7 +62,7 @@ Public Class AlertForm
         ' This runs on the worker thread, so Invoke marshals to the UI thread and blocks until the
         ' form is shown.
         If InvokeRequired Then
-            Invoke(someSub, True)
+            Invoke(setVisibleThrSafe, True)
         Else
             setVisible(True)
         End If
@@ -74,7 +74,7 @@ Public Class AlertForm
         m_audio.LoopEnable = False
         m_audio.StopSound()
         If InvokeRequired Then
-            Invoke(someSub, False)
+            Invoke(setVisibleThrSafe, False)
         Else
             setVisible(False)
         End If
