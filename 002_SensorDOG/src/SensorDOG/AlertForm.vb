@@ -32,12 +32,10 @@ Public Class AlertForm
         Application.DoEvents()
         Me.Visible = False
         Application.DoEvents()
-        If True Then
-            Using img As Image = Image.FromFile(m_alertSetting.ViewFile)
-                Me.picAlert.Image = img.Clone
-            End Using
-            m_timGifAnimation.Start()
-        End If
+        Using img As Image = Image.FromFile(m_alertSetting.ViewFile)
+            Me.picAlert.Image = img.Clone
+        End Using
+        m_timGifAnimation.Start()
 
     End Sub
 

@@ -114,8 +114,6 @@ Public Class MonitorClass
     Private Sub sendAlertTwitter()
         If m_setting.TwitteSetting.UseTwitter Then
             Try
-                Static tweetCount As Integer
-                tweetCount += 1
                 Dim TPW As New JalsaTro.TwitterPw.Client("YOUR_CONSUMER_KEY", "YOUR_CONSUMER_SECRET")
                 TPW.LoadConfig()
                 Dim message As String = ""
