@@ -11,11 +11,10 @@ Public Class frmMain
 
 #Region "外観を設定する"
     ''' <summary>
-    ''' Same value as Color.Fuchsia, which the designer uses for TransparencyKey and the ear
-    ''' buttons' TransparencyKeyColor. Keep them equal, or the magenta areas will show instead of
-    ''' being see-through.
+    ''' The designer's TransparencyKey and the ear buttons' TransparencyKeyColor are Fuchsia too.
+    ''' Keep them equal, or the magenta areas will show instead of being see-through.
     ''' </summary>
-    Private transparentKeyColor As Color = Color.FromArgb(255, 0, 255)
+    Private transparentKeyColor As Color = Color.Fuchsia
 #End Region
 
 #Region "ドラッグによるウィンドウ移動"

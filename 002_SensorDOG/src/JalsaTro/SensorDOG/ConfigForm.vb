@@ -170,7 +170,7 @@ Public Class ConfigForm
 
     Private Sub btnTwitterConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTwitterConfig.Click
         ' Starts OAuth only; the client is not kept and nothing from it goes into m_setting.
-        Dim t As New JalsaTro.TwitterPw.Client("YOUR_CONSUMER_KEY", "YOUR_CONSUMER_SECRET")
+        Dim t As New JalsaTro.TwitterPw.Client(AllSettingsClass.CK, AllSettingsClass.CKS)
         t.StartOAuth()
     End Sub
 

@@ -114,7 +114,7 @@ Public Class MonitorClass
     Private Sub sendAlertTwitter()
         If m_setting.TwitteSetting.UseTwitter Then
             Try
-                Dim TPW As New JalsaTro.TwitterPw.Client("YOUR_CONSUMER_KEY", "YOUR_CONSUMER_SECRET")
+                Dim TPW As New JalsaTro.TwitterPw.Client(AllSettingsClass.CK, AllSettingsClass.CKS)
                 TPW.LoadConfig()
                 Dim message As String = ""
                 ' The timestamp prefix keeps messages with the same text distinct.
