@@ -55,10 +55,15 @@ Namespace TwitterVB2
             End Try
         End Function
 
+        ''' <summary>
+        ''' Writes the data beside the file and then puts it in its place, so a reader never finds it half written.
+        ''' </summary>
         Public Sub Save()
-            Using sw As New IO.StreamWriter(FilePath)
+            Dim temp As String = FilePath & ".tmp"
+            Using sw As New IO.StreamWriter(temp)
                 Call New XmlSerializer(GetType(TwitterData)).Serialize(sw, Me)
             End Using
+            If IO.File.Exists(FilePath) Then IO.File.Replace(temp, FilePath, Nothing) Else IO.File.Move(temp, FilePath)
         End Sub
 
         Public Function FindAccount(ByVal screenName As String) As Account
